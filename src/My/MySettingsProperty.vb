@@ -1,0 +1,16 @@
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.NorbeVex.My.MySettings
+            Get
+                Return Global.NorbeVex.My.MySettings.Default
+            End Get
+        End Property
+
+    End Module
+
+End Namespace
