@@ -100,6 +100,8 @@ Public Class ZalsavelHttp
                 Dim dados As Byte() = Encoding.UTF8.GetBytes(texto)
                 ctx.Response.OutputStream.Write(dados, 0, dados.Length)
                 ctx.Response.Close()
+            Catch ex As ObjectDisposedException
+                Exit Do
             Catch ex As Exception
             End Try
         Loop
