@@ -200,7 +200,7 @@ Public Class Gerais
 
     Public Shared Function RetornaIPLocal() As String
         Try
-            Return (System.Net.Dns.GetHostAddresses(Dns.GetHostName())(0)).ToString()
+            Return Array.Find(System.Net.Dns.GetHostAddresses(Dns.GetHostName()), Function(ip) ip.AddressFamily = Sockets.AddressFamily.InterNetwork).ToString()
         Catch ex As Exception
             Return ""
         End Try

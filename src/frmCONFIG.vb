@@ -121,6 +121,16 @@ Public Class frmCONFIG
             Exit Sub
         End If
 
+        Dim qtdMifare As Byte
+
+        ' Accepts 0 to 255; with 0 the Mifare code is sent without padding.
+        If Byte.TryParse(txtQuant_dig_mifare.Text, qtdMifare) = False Then
+            Mensagem("Preencha a quantidade de dígitos do código Mifare corretamente", MsgBoxStyle.Exclamation)
+            tabPRINCIPAL.SelectedTab = tbpOUTROS
+            txtQuant_dig_mifare.Focus()
+            Exit Sub
+        End If
+
         With Configs
 
             .REPDHCP = chkREP_DHCP.Checked
@@ -143,9 +153,7 @@ Public Class frmCONFIG
             .Senha = txtSENHA.Text
             .UltNSR = NSR.ToString()
             .QuantidadeDigitos = qtd
-            ' Any text CByte cannot convert to 0 to 255 raises an exception here, after the fields
-            ' above are already in Configs.
-            .QuantidadeDigitosMifare = CByte(txtQuant_dig_mifare.Text)
+            .QuantidadeDigitosMifare = qtdMifare
 
 
         End With

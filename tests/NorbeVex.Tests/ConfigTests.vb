@@ -58,6 +58,7 @@ Public Class ConfigTests
     <InlineData("txtSERV_PORTA", "porta", "Preencha a porta do servidor corretamente")>
     <InlineData("txtULT_NSR", "x1", "Preencha o último NSR coletado corretamente")>
     <InlineData("txtQTD_DIGITOS", "0", "Preencha a quantidade de dígitos do código de barras corretamente")>
+    <InlineData("txtQuant_dig_mifare", "", "Preencha a quantidade de dígitos do código Mifare corretamente")>
     Public Sub CampoRecusadoDizSuaMensagemENaoGrava(campo As String, valor As String, mensagem As String)
         Using amb As New Ambiente()
             Dim frm As frmCONFIG = FormPreenchido()
