@@ -78,7 +78,6 @@ Public Class Gerais
         ' // Converter a cadeia de caracteres de entrada para byte
 
         transformEncryption = objDESprovider.CreateEncryptor
-        Dim objEncoder As New ASCIIEncoding()
         byteBuff = ASCIIEncoding.ASCII.GetBytes(xDATA)
 
         Return Convert.ToBase64String(
@@ -192,8 +191,8 @@ Public Class Gerais
             sw.WriteLine(Configs.SenhaPadrao.ToString())
             sw.WriteLine(EncryptData(Configs.Senha))
             sw.WriteLine(Configs.UltNSR)
-            sw.WriteLine(CInt(Configs.QuantidadeDigitos))
-            sw.WriteLine(CInt(Configs.QuantidadeDigitosMifare))
+            sw.WriteLine(Configs.QuantidadeDigitos)
+            sw.WriteLine(Configs.QuantidadeDigitosMifare)
             sw.Close()
         End Using
     End Sub
