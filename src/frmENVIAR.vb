@@ -82,14 +82,14 @@ Public Class frmENVIAR
 
     Private Sub EnviaFuncionarios()
 
-        Dim listae As New List(Of ZalsavelHttp.Funcionarios)
-        Dim listae2 As New List(Of ZalsavelHttp.FuncionariosExcluir)
+        Dim listaEnviar As New List(Of ZalsavelHttp.Funcionarios)
+        Dim listaExcluir As New List(Of ZalsavelHttp.FuncionariosExcluir)
         Dim lin, id As String
         Dim semPis As Boolean = False
 
         Using sr As New StreamReader(AppPath & "fun_sai.txt", System.Text.Encoding.Default)
 
-            Dim ex As ZalsavelHttp.FuncionariosExcluir
+            Dim excluir As ZalsavelHttp.FuncionariosExcluir
             Dim f As ZalsavelHttp.Funcionarios
 
             Do While Not sr.EndOfStream
@@ -101,13 +101,13 @@ Public Class frmENVIAR
                     ' the loop.
                     If lin.Substring(95, 1) = "E" Then
 
-                        ex = New ZalsavelHttp.FuncionariosExcluir()
-                        ex.PIS = lin.Substring(74, 20).Trim
+                        excluir = New ZalsavelHttp.FuncionariosExcluir()
+                        excluir.PIS = lin.Substring(74, 20).Trim
 
-                        If String.IsNullOrEmpty(ex.PIS) Then
+                        If String.IsNullOrEmpty(excluir.PIS) Then
                             semPis = True
                         Else
-                            listae2.Add(ex)
+                            listaExcluir.Add(excluir)
                         End If
 
                         Continue Do
@@ -131,7 +131,7 @@ Public Class frmENVIAR
                     If String.IsNullOrEmpty(f.PIS) Then
                         semPis = True
                     Else
-                        listae.Add(f)
+                        listaEnviar.Add(f)
                     End If
 
                 End If
@@ -146,12 +146,12 @@ Public Class frmENVIAR
             Mensagem("Alguns funcionários não possuem PIS e por isso não serão enviado ao REP", MsgBoxStyle.Exclamation)
         End If
 
-        ret = zalsavel.EnviarFuncionarios(listae.ToArray)
+        ret = zalsavel.EnviarFuncionarios(listaEnviar.ToArray)
 
         ' Removals are sent only if the additions succeeded, and ret then holds the removal
         ' result.
         If ret = ZalsavelHttp.ResultadoComunicacao.OK Then
-            ret = zalsavel.ExcluirFuncionarios(listae2.ToArray)
+            ret = zalsavel.ExcluirFuncionarios(listaExcluir.ToArray)
         End If
 
         ' envio_ok.txt lists the PIS of every added and every removed employee, and is written
@@ -160,11 +160,11 @@ Public Class frmENVIAR
 
             Using sw As New StreamWriter(AppPath & "envio_ok.txt", False, System.Text.Encoding.Default)
 
-                For Each f As ZalsavelHttp.Funcionarios In listae
+                For Each f As ZalsavelHttp.Funcionarios In listaEnviar
                     sw.WriteLine(f.PIS)
                 Next
 
-                For Each f As ZalsavelHttp.FuncionariosExcluir In listae2
+                For Each f As ZalsavelHttp.FuncionariosExcluir In listaExcluir
                     sw.WriteLine(f.PIS)
                 Next
 
@@ -207,8 +207,8 @@ Public Class frmENVIAR
 
         ' Truncates envio_ok.txt on open, so a list from an earlier run never remains after a
         ' failed send.
-        Using sr As New StreamWriter(AppPath & "envio_ok.txt", False, System.Text.Encoding.Default)
-            sr.Close()
+        Using sw As New StreamWriter(AppPath & "envio_ok.txt", False, System.Text.Encoding.Default)
+            sw.Close()
         End Using
 
     End Sub
